@@ -1,0 +1,8 @@
+#!/bin/sh
+# Stand-in for the store handheld terminal (a device, not rebuilt here): it sends the given
+# files as one YMODEM batch over a serial line, as the handheld does on its send key.
+# socat makes a pseudo-terminal, linked as COM1 in FOLDER (Mono opens the port name "COM1"
+# relative to the folder HTrcv is started from), and runs lrzsz's sb on the other end.
+# Usage: stubs/handheld.sh FOLDER FILE...    (exits when the batch is sent or refused)
+folder=$1; shift
+exec socat PTY,link="$folder/COM1",raw,echo=0 EXEC:"sb -q $*",pty,raw,echo=0
