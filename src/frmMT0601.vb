@@ -557,8 +557,8 @@ Public Class frmMT0601
                 Select Case TensRcv
                     Case "10", "11" : mintCnt(1) += 1   ' 棚卸
                     Case "20" : mintCnt(2) += 1         ' 発注
-                    Case "50" : mintCnt(3) += 1         ' 検品
-                    Case "21", "22", "28", "29" : mintCnt(4) += 1         ' 返品
+                    Case "50" : mintCnt(4) += 1         ' 検品
+                    Case "21", "22", "28", "29" : mintCnt(3) += 1         ' 返品
                     ' 出庫はKubunが2行目
                     Case "40" : mintCnt(5) += 1         ' 出庫
                     Case "41" : mintCnt(6) += 1         ' 入庫
