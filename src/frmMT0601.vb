@@ -429,6 +429,10 @@ Public Class frmMT0601
                 End If
                 ' 上記のﾌｧｲﾙをAPPEND       ' ｶｳﾝﾀ付の処理
 
+                If Retcd = 0 And Trim(gudtMyIni.XmlMyHostDir) <> "" Then    ' Hostのディレクトリへ Copy
+                    CopyToMyHost("Uri.dat")
+                    CopyToMyHost("Ht.dat")
+                End If
                 lngUriBytes = ApendSyori(Retcd, "Uri.dat")
                 lngHtBytes = ApendSyori(Retcd, "Ht.dat")
                 If Retcd = 0 Then
