@@ -4,5 +4,7 @@
 # socat makes a pseudo-terminal, linked as COM1 in FOLDER (Mono opens the port name "COM1"
 # relative to the folder HTrcv is started from), and runs lrzsz's sb on the other end.
 # Usage: stubs/handheld.sh FOLDER FILE...    (exits when the batch is sent or refused)
+# With no FILE it only stays on the line, sending nothing, until it is stopped.
 folder=$1; shift
-exec socat PTY,link="$folder/COM1",raw,echo=0 EXEC:"sb -q $*",pty,raw,echo=0
+if [ $# -eq 0 ]; then send="sleep 3600"; else send="sb -q $*"; fi
+exec socat PTY,link="$folder/COM1",raw,echo=0 EXEC:"$send",pty,raw,echo=0
