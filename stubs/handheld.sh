@@ -6,5 +6,5 @@
 # Usage: stubs/handheld.sh FOLDER FILE...    (exits when the batch is sent or refused)
 # With no FILE it only stays on the line, sending nothing, until it is stopped.
 folder=$1; shift
-if [ $# -eq 0 ]; then send="sleep 3600"; else send="sb -q $*"; fi
+if [ $# -eq 0 ]; then send="sleep 3600"; else send="sb -k -q $*"; fi
 exec socat PTY,link="$folder/COM1",raw,echo=0 EXEC:"$send",pty,raw,echo=0

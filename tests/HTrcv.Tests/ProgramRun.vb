@@ -116,7 +116,9 @@ Friend NotInheritable Class ProgramRun
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If mThread.IsAlive Then Form.Invoke(Sub() Form.Close())
+        ' A receive that a failed test leaves running is cancelled as F3 would, then the form closed
+        gblnFlgCancel = True
+        If mThread.IsAlive Then Form.BeginInvoke(Sub() Form.Close())
         mThread.Join(10000)
         If mHandheld IsNot Nothing AndAlso Not mHandheld.HasExited Then Process.Start("kill", mHandheld.Id.ToString()).WaitForExit()
     End Sub

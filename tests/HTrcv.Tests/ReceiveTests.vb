@@ -3,9 +3,9 @@ Imports System.IO
 ''' <summary>The receive jobs: serial (YMODEM from the handheld stand-in), FTP drop and host folder.</summary>
 Public Class ReceiveTests
 
-    ' 40 棚卸 lines make Ht.dat larger than one 1024-byte block; one 検品 and two 返品 follow
+    ' 50 棚卸 lines make Ht.dat larger than one 1024-byte block; one 検品 and two 返品 follow
     Private Shared ReadOnly HtData As String =
-        String.Concat(Enumerable.Repeat("1001234567890123456789" & vbCrLf, 40)) &
+        String.Concat(Enumerable.Repeat("1001234567890123456789" & vbCrLf, 50)) &
         "5001230000000" & vbCrLf & "2101230000" & vbCrLf & "2101239999" & vbCrLf
     Private Const UriData As String = "7101230000001234" & vbCrLf
 
@@ -31,9 +31,9 @@ Public Class ReceiveTests
             Assert.False(File.Exists(ProgramRun.HandyDir & "/Ht.dat"))
             ' 店番|棚卸|発注|返品|検品|出庫|入庫|売上|その他|受信日時|受信結果
             Dim row As String() = run.Rows().Single().Split("|"c)
-            Assert.Equal({"0123", "40", "", "2", "1", "", "", "1", ""}, row.Take(9).ToArray())
+            Assert.Equal({"0123", "50", "", "2", "1", "", "", "1", ""}, row.Take(9).ToArray())
             Assert.Equal("正常", row(10))
-            Assert.StartsWith("0123,40,0,2,1,0,0,1,0,", File.ReadAllText(ProgramRun.HandyDir & "/HtRecv.txt").TrimStart(ChrW(&HFEFF)))
+            Assert.StartsWith("0123,50,0,2,1,0,0,1,0,", File.ReadAllText(ProgramRun.HandyDir & "/HtRecv.txt").TrimStart(ChrW(&HFEFF)))
         End Using
     End Sub
 
@@ -82,7 +82,7 @@ Public Class ReceiveTests
     Public Sub Ftp_PicksUpDroppedFilesAtStartAndOnF11()
         ProgramRun.WriteUserIni("ftp", "XmlMyPrinter", "ASP")
         Using run As New ProgramRun("ftp", "01HT.dat", HtData, "02URI.dat", UriData)
-            Assert.Equal({"0123|40||2|1||||", "0123|||||||1|"}, run.Rows().Select(Function(r) String.Join("|", r.Split("|"c).Take(9))).OrderBy(Function(r) r, StringComparer.Ordinal).ToArray())
+            Assert.Equal({"0123|50||2|1||||", "0123|||||||1|"}, run.Rows().Select(Function(r) String.Join("|", r.Split("|"c).Take(9))).OrderBy(Function(r) r, StringComparer.Ordinal).ToArray())
             Assert.Equal(HtData, File.ReadAllText(ProgramRun.HandyDir & "/HtALL.dat"))
             Assert.Equal(UriData, File.ReadAllText(ProgramRun.HandyDir & "/UriALL.dat"))
             Assert.False(File.Exists(ProgramRun.HandyDir & "/01HT.dat"))
@@ -106,12 +106,13 @@ Public Class ReceiveTests
             run.StartHandheld("Ht.dat", HtData, "Uri.dat", UriData)
             run.Press(Keys.F11)
             run.Answer(DialogResult.No)
-            Dim copies As String() = Directory.GetFiles(hostDir).OrderBy(Function(f) f).ToArray()
-            Assert.Equal(2, copies.Length)
-            Assert.Matches("/\d{12}Ht\.dat$", copies(0))
-            Assert.Equal(HtData, File.ReadAllText(copies(0)))
-            Assert.Matches("/\d{12}Uri\.dat$", copies(1))
-            Assert.Equal(UriData, File.ReadAllText(copies(1)))
+            Assert.Equal(2, Directory.GetFiles(hostDir).Length)
+            Dim htCopy As String = Directory.GetFiles(hostDir, "*Ht.dat").Single()
+            Assert.Matches("/\d{12}Ht\.dat$", htCopy)
+            Assert.Equal(HtData, File.ReadAllText(htCopy))
+            Dim uriCopy As String = Directory.GetFiles(hostDir, "*Uri.dat").Single()
+            Assert.Matches("/\d{12}Uri\.dat$", uriCopy)
+            Assert.Equal(UriData, File.ReadAllText(uriCopy))
             Assert.Equal(HtData, File.ReadAllText(ProgramRun.HandyDir & "/HtALL.dat"))
             Assert.Equal(2, Directory.GetFiles(ProgramRun.HandyDir & "/Data_Bak").Length)
         End Using
