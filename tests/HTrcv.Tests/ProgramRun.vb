@@ -57,14 +57,25 @@ Friend NotInheritable Class ProgramRun
         File.WriteAllText(AppDir & "/" & userDir & "/INI/Handy_B.xml", xml, SJis)
     End Sub
 
-    ''' <summary>Starts the handheld stand-in on COM1 here, sending the given name/content pairs.</summary>
+    ''' <summary>
+    ''' Starts the handheld stand-in on COM1 here, sending the given name/content pairs; a "+" starts
+    ''' the batch of the next terminal.
+    ''' </summary>
     Public Sub StartHandheld(ParamArray nameContents As String())
         Dim files As New List(Of String)
-        Directory.CreateDirectory(AppDir & "/handheld")
-        For i As Integer = 0 To nameContents.Length - 1 Step 2
-            files.Add(AppDir & "/handheld/" & nameContents(i))
-            File.WriteAllText(files.Last(), nameContents(i + 1))
-        Next
+        Dim i As Integer = 0, batch As Integer = 0
+        Do While i < nameContents.Length
+            If nameContents(i) = "+" Then
+                batch += 1
+                files.Add("+")
+                i += 1
+            Else
+                files.Add(AppDir & "/handheld/" & batch & "/" & nameContents(i))
+                Directory.CreateDirectory(Path.GetDirectoryName(files.Last()))
+                File.WriteAllText(files.Last(), nameContents(i + 1))
+                i += 2
+            End If
+        Loop
         mHandheld = Process.Start("sh", Handheld & " " & AppDir & " " & String.Join(" ", files))
         WaitFor(Function() File.Exists(AppDir & "/COM1"))
     End Sub

@@ -15,24 +15,29 @@ Public Class ReceiveTests
     End Function
 
     <Fact>
-    Public Sub SerialReceive_AppendsBacksUpAndAddsOneCountedRow()
+    Public Sub SerialReceive_AppendsBacksUpAndAddsACountedRowPerTerminal()
+        Const Ht2 As String = "2009990000" & vbCrLf
         Using run As New ProgramRun(Nothing, "HtALL.dat", "earlier" & vbCrLf)
-            run.StartHandheld("Ht.dat", HtData, "Uri.dat", UriData)
+            run.StartHandheld("Ht.dat", HtData, "Uri.dat", UriData, "+", "Ht.dat", Ht2)
             run.Press(Keys.F11)
-            Assert.Contains("続けて別のハンディーターミナル", run.Answer(DialogResult.No))
+            Assert.Contains("続けて別のハンディーターミナル", run.Answer(DialogResult.Yes))
+            run.Answer(DialogResult.No)
 
-            Assert.Equal("earlier" & vbCrLf & HtData, File.ReadAllText(ProgramRun.HandyDir & "/HtALL.dat"))
+            Assert.Equal("earlier" & vbCrLf & HtData & Ht2, File.ReadAllText(ProgramRun.HandyDir & "/HtALL.dat"))
             Assert.Equal(UriData, File.ReadAllText(ProgramRun.HandyDir & "/UriALL.dat"))
-            Dim backups As String() = Directory.GetFiles(ProgramRun.HandyDir & "/Data_Bak").Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray()
-            Assert.Equal(2, backups.Length)
-            Assert.Equal(HtData, File.ReadAllText(ProgramRun.HandyDir & "/Data_Bak/" & backups(0)))
+            Dim backups As String() = Directory.GetFiles(ProgramRun.HandyDir & "/Data_Bak").Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f, StringComparer.Ordinal).ToArray()
+            Assert.Equal(3, backups.Length)
             Assert.Matches("^H\d{12}\.dat$", backups(0))
-            Assert.Equal("U" & backups(0).Substring(1), backups(1))
+            Assert.Equal(HtData, File.ReadAllText(ProgramRun.HandyDir & "/Data_Bak/" & backups(0)))
+            Assert.Equal(Ht2, File.ReadAllText(ProgramRun.HandyDir & "/Data_Bak/" & backups(1)))
+            Assert.Equal("U" & backups(0).Substring(1), backups(2))
             Assert.False(File.Exists(ProgramRun.HandyDir & "/Ht.dat"))
-            ' 店番|棚卸|発注|返品|検品|出庫|入庫|売上|その他|受信日時|受信結果
-            Dim row As String() = run.Rows().Single().Split("|"c)
-            Assert.Equal({"0123", "50", "", "2", "1", "", "", "1", ""}, row.Take(9).ToArray())
-            Assert.Equal("正常", row(10))
+            ' newest first: 店番|棚卸|発注|返品|検品|出庫|入庫|売上|その他|受信日時|受信結果
+            Dim rows As String()() = run.Rows().Select(Function(r) r.Split("|"c)).ToArray()
+            Assert.Equal(2, rows.Length)
+            Assert.Equal({"0999", "", "1", "", "", "", "", "", ""}, rows(0).Take(9).ToArray())
+            Assert.Equal({"0123", "50", "", "2", "1", "", "", "1", ""}, rows(1).Take(9).ToArray())
+            Assert.Equal("正常", rows(1)(10))
             Assert.StartsWith("0123,50,0,2,1,0,0,1,0,", File.ReadAllText(ProgramRun.HandyDir & "/HtRecv.txt").TrimStart(ChrW(&HFEFF)))
         End Using
     End Sub
