@@ -427,12 +427,12 @@ Public Class frmMT0601
                 Else
                     subPutLog("受信 異常終了 Ret=" + Retcd.ToString)
                 End If
-                ' 上記のﾌｧｲﾙをAPPEND       ' ｶｳﾝﾀ付の処理
-
                 If Retcd = 0 And Trim(gudtMyIni.XmlMyHostDir) <> "" Then    ' Hostのディレクトリへ Copy
                     CopyToMyHost("Uri.dat")
                     CopyToMyHost("Ht.dat")
                 End If
+                ' 上記のﾌｧｲﾙをAPPEND       ' ｶｳﾝﾀ付の処理
+
                 lngUriBytes = ApendSyori(Retcd, "Uri.dat")
                 lngHtBytes = ApendSyori(Retcd, "Ht.dat")
                 If Retcd = 0 Then

@@ -4,8 +4,8 @@
 ' </auto-generated>
 '------------------------------------------------------------------------------
 
-Option Strict On
 Option Explicit On
+Option Strict Off
 
 Namespace My
 
