@@ -54,8 +54,8 @@ Module modMain
         If My.Application.CommandLineArgs.Count > 0 Then
             gstrUserDir = "\" & Trim(My.Application.CommandLineArgs(0))
         End If
-        ' ユーザーフォルダが無い時は続けられない
-        Return My.Computer.FileSystem.DirectoryExists(gstrAPL_PATH & gstrUserDir)
+        ' ユーザーフォルダや設定ファイルが無い時は fncReadHandyIni のチェックでメッセージを出して終る
+        Return True
     End Function
 
     '*************************************************************************************
