@@ -510,8 +510,11 @@ Public Class frmMT0601
             RetBytes = fi.Length
             '  About Backup as Bin Copy
             If fi.Length <> 0 Then
-                ' An empty file is neither appended nor moved and stays where it is.
                 My.Computer.FileSystem.MoveFile(strCheckFile, strBackupFile, True)
+            Else
+                ' An empty file is neither appended nor kept; deleting it keeps an FTP rescan from
+                ' counting it again.
+                My.Computer.FileSystem.DeleteFile(strCheckFile)
             End If
         End If
         Return (RetBytes)
@@ -908,11 +911,11 @@ Public Class frmMT0601
     '*************************************************************************************
     '* 2014/04/18    Check-boxを使わないで 正常・異常をcontorolするｒｔｎへと変更
     Public Function fncCheck履歴() As Boolean
-        ' A row counts as incomplete with fewer than 12 subitems, the item text included. Rows
-        ' built by DisplayFileInfo, or loaded from its lines, have 11 (店番, eight counts, time,
-        ' status), so any of them makes this True. An empty list returns False.
+        ' A row counts as incomplete when its 受信結果 is missing or not 正常. Rows built by
+        ' DisplayFileInfo, or loaded from its lines, have 11 subitems (店番, eight counts, time,
+        ' status). An empty list, or one of normal rows only, returns False.
         For Each lsvItem As ListViewItem In lsv履歴.Items
-            If lsvItem.SubItems.Count < 12 Then
+            If lsvItem.SubItems.Count <= STATUS.Index OrElse lsvItem.SubItems(STATUS.Index).Text <> gstrErrMsg(0) Then
                 Return (True)
             End If
         Next

@@ -37,11 +37,11 @@ Public Class HistoryTests
     End Sub
 
     <Fact>
-    Public Sub CheckHistory_TellsWhetherRowsAreShown()
+    Public Sub CheckHistory_TellsWhetherAReceiveIsIncomplete()
         Using run As New ProgramRun(Nothing)
             Assert.False(run.Call(Function() run.Form.fncCheck履歴()))
         End Using
-        Using run As New ProgramRun(Nothing, "HtRecv.txt", History)
+        Using run As New ProgramRun(Nothing, "HtRecv.txt", History & "0004,0,0,0,0,0,0,0,0,26/12/04 10:00:00,タイムアウト" & vbCrLf)
             Assert.True(run.Call(Function() run.Form.fncCheck履歴()))
         End Using
     End Sub
