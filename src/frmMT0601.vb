@@ -156,10 +156,10 @@ Public Class frmMT0601
         End If
         lblDataKeta.Text = gintDataKeta.ToString & "桁モード"
 
-        ' The static sort flags all start False, so this first call sorts column 9 (受信日時)
+        ' The static sort flags all start False, so this first call sorts the 受信日時 column
         ' descending, newest first, and the next click on that header sorts ascending. The
         ' yy/MM/dd HH:mm:ss text orders by time when compared as text, within one century.
-        sublsv履歴Sort(9)
+        sublsv履歴Sort(RcvDateTime.Index)
 
         ' ボタンのDisplay
         btn02.Visible = lsv履歴.Visible
@@ -455,7 +455,7 @@ Public Class frmMT0601
                     DisplayFileInfo()
                     Me.Cursor = Cursors.Default
                     ' 
-                    lsv履歴.ListViewItemSorter = New ListViewItemComparer.Descending(9)
+                    lsv履歴.ListViewItemSorter = New ListViewItemComparer.Descending(RcvDateTime.Index)
                     ' 
                     strErr = "続けて別のハンディーターミナルの受信を行いますか？"
                     ' No is the default button, so Enter ends the loop.
@@ -856,7 +856,7 @@ Public Class frmMT0601
         ' FTP受信と 直結RS-232C受信を分ける
         If gblnFTP = True Then
             ToHtFileFromFtpFile()
-            lsv履歴.ListViewItemSorter = New ListViewItemComparer.Descending(9)
+            lsv履歴.ListViewItemSorter = New ListViewItemComparer.Descending(RcvDateTime.Index)
 
 
         Else
