@@ -189,7 +189,7 @@ Public Class frmMT0601
         Dim Enc As System.Text.Encoding = System.Text.Encoding.GetEncoding("Shift_JIS") ' 文字コード
         Dim Xml As XmlSerializer = New XmlSerializer(GetType(HandyIni))
         ' Holds the sum of the fourteen field widths; widths adding up to 59 return 59.
-        Dim RetStr As Integer = 0
+        Dim intDataKeta As Integer = 0
         '
         Dim strFPath1 As String
         strFPath1 = My.Application.Info.DirectoryPath & gstrUserDir & "\INI\Handy_B.xml"
@@ -226,21 +226,21 @@ Public Class frmMT0601
         If Not IsNumeric(gudtMyIni.Xml桁数_売価) Then Return (-3)     ' 設定ファイルの内容が異常です。
         If Not IsNumeric(gudtMyIni.Xml桁数_部門FLG) Then Return (-3)     ' 設定ファイルの内容が異常です。
 
-        RetStr = RetStr + CInt(gudtMyIni.Xml桁数_区分)
-        RetStr = RetStr + CInt(gudtMyIni.Xml桁数_店番)
-        RetStr = RetStr + CInt(gudtMyIni.Xml桁数_号機)
-        RetStr = RetStr + CInt(gudtMyIni.Xml桁数_汎用)
-        RetStr = RetStr + CInt(gudtMyIni.Xml桁数_JAN)
-        RetStr = RetStr + CInt(gudtMyIni.Xml桁数_数量)
-        RetStr = RetStr + CInt(gudtMyIni.Xml桁数_日付)
-        RetStr = RetStr + CInt(gudtMyIni.Xml桁数_時刻)
-        RetStr = RetStr + CInt(gudtMyIni.Xml桁数_担当)
-        RetStr = RetStr + CInt(gudtMyIni.Xml桁数_仕入先)
-        RetStr = RetStr + CInt(gudtMyIni.Xml桁数_帳合先)
-        RetStr = RetStr + CInt(gudtMyIni.Xml桁数_原価)
-        RetStr = RetStr + CInt(gudtMyIni.Xml桁数_売価)
-        RetStr = RetStr + CInt(gudtMyIni.Xml桁数_部門FLG)
-        Return (RetStr)
+        intDataKeta = intDataKeta + CInt(gudtMyIni.Xml桁数_区分)
+        intDataKeta = intDataKeta + CInt(gudtMyIni.Xml桁数_店番)
+        intDataKeta = intDataKeta + CInt(gudtMyIni.Xml桁数_号機)
+        intDataKeta = intDataKeta + CInt(gudtMyIni.Xml桁数_汎用)
+        intDataKeta = intDataKeta + CInt(gudtMyIni.Xml桁数_JAN)
+        intDataKeta = intDataKeta + CInt(gudtMyIni.Xml桁数_数量)
+        intDataKeta = intDataKeta + CInt(gudtMyIni.Xml桁数_日付)
+        intDataKeta = intDataKeta + CInt(gudtMyIni.Xml桁数_時刻)
+        intDataKeta = intDataKeta + CInt(gudtMyIni.Xml桁数_担当)
+        intDataKeta = intDataKeta + CInt(gudtMyIni.Xml桁数_仕入先)
+        intDataKeta = intDataKeta + CInt(gudtMyIni.Xml桁数_帳合先)
+        intDataKeta = intDataKeta + CInt(gudtMyIni.Xml桁数_原価)
+        intDataKeta = intDataKeta + CInt(gudtMyIni.Xml桁数_売価)
+        intDataKeta = intDataKeta + CInt(gudtMyIni.Xml桁数_部門FLG)
+        Return (intDataKeta)
         ' finish
 
     End Function
