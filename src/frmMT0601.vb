@@ -932,7 +932,6 @@ Public Class frmMT0601
     '２０１４０９１５  Rename MyCheckとAppend&HtData集計件数のCountをpublicにした
     Private Sub ToHtFileFromFtpFile()
         Dim fi As System.IO.FileInfo
-        Dim l As Long
         Dim strDir As String = Application.StartupPath & C_DIR_HANDY
         Dim HeadStr As String = "*HT.dat"
         fi = Nothing
@@ -955,7 +954,7 @@ Public Class frmMT0601
                 mstr店番 = ""
                 gudtRcvInfo.dtmStart = fi.CreationTime
                 '   "Append＆HTrecv.Txtへの書込み"
-                l = ApendSyori(0, fi.Name)
+                ApendSyori(0, fi.Name)
                 DisplayFileInfo()
             Next foundFile
             ' URI.datの処理
@@ -969,7 +968,7 @@ Public Class frmMT0601
                 mstr店番 = ""
                 gudtRcvInfo.dtmStart = fi.CreationTime
                 '   "Append＆HTrecv.Txtへの書込み"
-                l = ApendSyori(0, fi.Name)
+                ApendSyori(0, fi.Name)
                 DisplayFileInfo()
             Next foundFile
         Catch exc As Exception
